@@ -4,7 +4,7 @@ Public Class Form1
 
     Dim idHry As Integer
     Dim pocetTahu As Integer
-    Dim mapa As List(Of List(Of IPolicko))
+    Dim mapa As New List(Of List(Of IPolicko))
     Dim ja As New Hrac
     Dim protivnik As New Nepritel
     Dim lastPaint
@@ -65,6 +65,7 @@ Public Class Form1
 
     Private Sub Form1_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         If Not IsNothing(lastPaint) Then
+            PictureBox1.Update()  'the PictureBox paints its white background first, then the map goes over it
             printMap(lastPaint)
         End If
     End Sub
