@@ -61,6 +61,7 @@ Public Class Form1
         If Not IsNothing(protivnik) Then
             protivnik.NakresliSe(g)
         End If
+        g.Dispose()
     End Sub
 
     Private Sub Form1_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
@@ -176,12 +177,12 @@ Public Class Form1
         Dim centrala As Poklad = Nothing  'kam má jít
         Dim centralaX As Integer = -1  'jeho souradnice
         Dim centralaY As Integer = -1
-        ' While carrying treasure the target is the first own-base cell, with no move check. (-1,
-        ' -1) is returned when no treasure passes the move check.
+        ' While carrying treasure the target is the first own-base cell that can be reached, with
+        ' no move check. (-1, -1) is returned when no treasure passes the move check.
         If ja.poklad > 0 Then
             For y = 0 To 9
                 For x = 0 To 9
-                    If TypeOf mapa(y)(x) Is MojeZakladna Then
+                    If TypeOf mapa(y)(x) Is MojeZakladna AndAlso delkaTrasy(x, y) < Integer.MaxValue Then
                         Return New Point(x, y)
                     End If
                 Next
@@ -421,6 +422,7 @@ Public Class Form1
 
         End While
 
+        If delky(target.Y)(target.X) = -1 Then Return Integer.MaxValue  'cíl je zazděný, nedojde se k němu
 
         Dim destination As New List(Of Point)  'kam pude
         Dim poziceX As Point = target
@@ -464,7 +466,8 @@ Public Class Form1
 
         destination.Add(start)
         ' The count includes both the start and the target cell, so it is steps plus one: a
-        ' treasure two moves away gives 3, and the current cell itself gives 1.
+        ' treasure two moves away gives 3, and the current cell itself gives 1. A cell that
+        ' cannot be reached gives Integer.MaxValue, which no move check passes.
         Return destination.Count
     End Function
 

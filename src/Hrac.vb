@@ -9,7 +9,9 @@ Class Hrac
     Public Overridable Sub NakresliSe(g As Graphics)
         g.FillEllipse(Brushes.Yellow, x * 30, y * 30, 30, 30)
         g.DrawEllipse(Pens.Orange, x * 30, y * 30, 30, 30)
-        g.DrawString(score, New Font("Calibiri", 10), Brushes.Blue, x * 30 + 10, y * 30 + 10)
+        Using pismo As New Font("Calibiri", 10)
+            g.DrawString(score, pismo, Brushes.Blue, x * 30 + 10, y * 30 + 10)
+        End Using
     End Sub
 
     Public Sub nactiData(radek As String)

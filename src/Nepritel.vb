@@ -5,7 +5,9 @@ Class Nepritel
     ''' </summary>
     Public Overrides Sub NakresliSe(g As Graphics)
         g.FillEllipse(Brushes.OrangeRed, x * 30, y * 30, 30, 30)
-        g.DrawString(score, New Font("Calibiri", 10), Brushes.Blue, x * 30 + 10, y * 30 + 10)
+        Using pismo As New Font("Calibiri", 10)
+            g.DrawString(score, pismo, Brushes.Blue, x * 30 + 10, y * 30 + 10)
+        End Using
     End Sub
 
 End Class

@@ -88,9 +88,10 @@ Public Class Form1Tests
         Assert.AreEqual({"Neseš = 0", "Score = 5", "Tahů 14/20"}, {Text("lblNeses"), Text("lblScore"), Text("lblTahy")})
     End Sub
 
+    ' The walled-in 12 and the walled-in first base cell cannot be reached, so they are passed over.
     <Test>
     Sub AutopilotTakesTheHighestTreasureThenHeadsHome()
-        Spust(20, "3 1", "10 10", "++03..0905")
+        Spust(20, "5 1", "10 10", "++XX++03..0905", "XXXX", "XX12XX", "..XX")
         Klik("btnStart")
         Klik("btnAutopilot")
         Assert.AreEqual("Neseš = 9", Text("lblNeses"))
