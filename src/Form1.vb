@@ -30,31 +30,31 @@ Public Class Form1
         g = PictureBox1.CreateGraphics
         mapa = New List(Of List(Of IPolicko))
 
-        For zedniPolicka = 0 To 9
+        For y = 0 To 9
             mapa.Add(New List(Of IPolicko))
-            For strlenPolicka = 0 To 9
+            For x = 0 To 9
                 ' Each trimmed row holds ten two-character cells, so cell x is at characters 2x
                 ' and 2x+1.
-                Dim prvni As Char = lines(zedniPolicka).Trim()(strlenPolicka * 2)
-                Dim druhemu As Char = lines(zedniPolicka).Trim()(strlenPolicka * 2 + 1)
-                Dim radek As String = prvni & druhemu
+                Dim prvni As Char = lines(y).Trim()(x * 2)
+                Dim druhy As Char = lines(y).Trim()(x * 2 + 1)
+                Dim policko As String = prvni & druhy
 
-                Select Case radek
+                Select Case policko
                     Case "++"
-                        mapa.Item(zedniPolicka).Add(New MojeZakladna)
+                        mapa.Item(y).Add(New MojeZakladna)
                     Case "--"
-                        mapa.Item(zedniPolicka).Add(New TvojeZakladna)
+                        mapa.Item(y).Add(New TvojeZakladna)
                     Case ".."
-                        mapa.Item(zedniPolicka).Add(New VolnePolicko)
+                        mapa.Item(y).Add(New VolnePolicko)
                     Case "XX"
-                        mapa.Item(zedniPolicka).Add(New Zed)
+                        mapa.Item(y).Add(New Zed)
                     Case Else
                         ' Any other pair must be numeric: "07" becomes a treasure worth 7, and a
                         ' non-numeric pair throws here.
-                        mapa.Item(zedniPolicka).Add(New Poklad(CInt(radek)))
+                        mapa.Item(y).Add(New Poklad(CInt(policko)))
                 End Select
                 ' Drawing takes column then row, the reverse of the mapa(row)(column) indexing.
-                mapa(zedniPolicka)(strlenPolicka).NakresliSe(strlenPolicka, zedniPolicka, g)
+                mapa(y)(x).NakresliSe(x, y, g)
             Next
         Next
         ja.NakresliSe(g)
