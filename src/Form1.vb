@@ -173,10 +173,10 @@ Public Class Form1
     End Sub
 
     Private Function cilAutopilota() As Point
-        Dim delkaSUT As Integer
-        Dim centrala As Poklad = Nothing  'kam má jít
-        Dim centralaX As Integer = -1  'jeho souradnice
-        Dim centralaY As Integer = -1
+        Dim delkaKCili As Integer
+        Dim cilovyPoklad As Poklad = Nothing  'kam má jít
+        Dim cilX As Integer = -1  'jeho souradnice
+        Dim cilY As Integer = -1
         ' While carrying treasure the target is the first own-base cell that can be reached, with
         ' no move check. (-1, -1) is returned when no treasure passes the move check.
         If ja.poklad > 0 Then
@@ -192,21 +192,21 @@ Public Class Form1
             For x = 0 To 9
                 ' Picks the highest treasure value. Among equal values the shorter route wins, and
                 ' on a full tie the first one found in row-major order stays.
-                If (IsNothing(centrala) And TypeOf mapa(y)(x) Is Poklad) Or
-                (Not IsNothing(centrala) AndAlso TypeOf mapa(y)(x) Is Poklad AndAlso DirectCast(mapa(y)(x), Poklad).hodnotaPokladu > centrala.hodnotaPokladu) Or
-                (Not IsNothing(centrala) AndAlso TypeOf mapa(y)(x) Is Poklad AndAlso DirectCast(mapa(y)(x), Poklad).hodnotaPokladu = centrala.hodnotaPokladu AndAlso delkaSUT > delkaTrasy(x, y)) Then 'zajisti, ze to vezme nejodpovidajicia z nejakových nejlepších pokladů, po 
+                If (IsNothing(cilovyPoklad) And TypeOf mapa(y)(x) Is Poklad) Or
+                (Not IsNothing(cilovyPoklad) AndAlso TypeOf mapa(y)(x) Is Poklad AndAlso DirectCast(mapa(y)(x), Poklad).hodnotaPokladu > cilovyPoklad.hodnotaPokladu) Or
+                (Not IsNothing(cilovyPoklad) AndAlso TypeOf mapa(y)(x) Is Poklad AndAlso DirectCast(mapa(y)(x), Poklad).hodnotaPokladu = cilovyPoklad.hodnotaPokladu AndAlso delkaKCili > delkaTrasy(x, y)) Then 'zajisti, ze to vezme nejodpovidajicia z nejakových nejlepších pokladů, po 
                     ' Uses that same count, so a treasure is kept only if steps + 1 < moves
                     ' available; with 6 moves it must be at most 4 steps away.
                     If delkaTrasy(x, y) < pocetTahuProMe() Then 'zajisti, ze soucet delek je mensi nez pocet tahu aby dojel
-                        centrala = DirectCast(mapa(y)(x), Poklad)
-                        centralaX = x
-                        centralaY = y
-                        delkaSUT = delkaTrasy(x, y)
+                        cilovyPoklad = DirectCast(mapa(y)(x), Poklad)
+                        cilX = x
+                        cilY = y
+                        delkaKCili = delkaTrasy(x, y)
                     End If
                 End If
             Next
         Next
-        Return New Point(centralaX, centralaY)
+        Return New Point(cilX, cilY)
     End Function
 
     Private Function autopilot() As Char
@@ -291,39 +291,39 @@ Public Class Form1
 
 
         Dim destination As New List(Of Point)  'kam pude
-        Dim poziceX As Point = target
-        While (poziceX <> start)
-            destination.Add(poziceX)
+        Dim pozice As Point = target
+        While (pozice <> start)
+            destination.Add(pozice)
 
             Try
                 ' Walks back from the target to a neighbour with a smaller, visited length, trying
                 ' left, right, up, down in that order.
-                If delky(poziceX.Y)(poziceX.X - 1) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y)(poziceX.X - 1) > -1 Then
-                    poziceX.X = poziceX.X - 1
+                If delky(pozice.Y)(pozice.X - 1) < delky(pozice.Y)(pozice.X) And delky(pozice.Y)(pozice.X - 1) > -1 Then
+                    pozice.X = pozice.X - 1
                     Continue While
                 End If
             Catch ex As Exception
                 'pokud bod neexistuje dál je to chytaný v Catch
             End Try
             Try
-                If delky(poziceX.Y)(poziceX.X + 1) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y)(poziceX.X + 1) > -1 Then
-                    poziceX.X = poziceX.X + 1
+                If delky(pozice.Y)(pozice.X + 1) < delky(pozice.Y)(pozice.X) And delky(pozice.Y)(pozice.X + 1) > -1 Then
+                    pozice.X = pozice.X + 1
                     Continue While
                 End If
             Catch ex As Exception
                 'pokud bod neexistuje dál je to chytaný v Catch
             End Try
             Try
-                If delky(poziceX.Y - 1)(poziceX.X) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y - 1)(poziceX.X) > -1 Then
-                    poziceX.Y = poziceX.Y - 1
+                If delky(pozice.Y - 1)(pozice.X) < delky(pozice.Y)(pozice.X) And delky(pozice.Y - 1)(pozice.X) > -1 Then
+                    pozice.Y = pozice.Y - 1
                     Continue While
                 End If
             Catch ex As Exception
                 'pokud bod neexistuje dál je to chytaný v Catch
             End Try
             Try
-                If delky(poziceX.Y + 1)(poziceX.X) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y + 1)(poziceX.X) > -1 Then
-                    poziceX.Y = poziceX.Y + 1
+                If delky(pozice.Y + 1)(pozice.X) < delky(pozice.Y)(pozice.X) And delky(pozice.Y + 1)(pozice.X) > -1 Then
+                    pozice.Y = pozice.Y + 1
                     Continue While
                 End If
             Catch ex As Exception
@@ -425,37 +425,37 @@ Public Class Form1
         If delky(target.Y)(target.X) = -1 Then Return Integer.MaxValue  'cíl je zazděný, nedojde se k němu
 
         Dim destination As New List(Of Point)  'kam pude
-        Dim poziceX As Point = target
-        While (poziceX <> start)
-            destination.Add(poziceX)
+        Dim pozice As Point = target
+        While (pozice <> start)
+            destination.Add(pozice)
 
             Try
-                If delky(poziceX.Y)(poziceX.X - 1) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y)(poziceX.X - 1) > -1 Then
-                    poziceX.X = poziceX.X - 1
+                If delky(pozice.Y)(pozice.X - 1) < delky(pozice.Y)(pozice.X) And delky(pozice.Y)(pozice.X - 1) > -1 Then
+                    pozice.X = pozice.X - 1
                     Continue While
                 End If
             Catch ex As Exception
                 'pokud bod neexistuje dál je to chytaný v Catch
             End Try
             Try
-                If delky(poziceX.Y)(poziceX.X + 1) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y)(poziceX.X + 1) > -1 Then
-                    poziceX.X = poziceX.X + 1
+                If delky(pozice.Y)(pozice.X + 1) < delky(pozice.Y)(pozice.X) And delky(pozice.Y)(pozice.X + 1) > -1 Then
+                    pozice.X = pozice.X + 1
                     Continue While
                 End If
             Catch ex As Exception
                 'pokud bod neexistuje dál je to chytaný v Catch
             End Try
             Try
-                If delky(poziceX.Y - 1)(poziceX.X) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y - 1)(poziceX.X) > -1 Then
-                    poziceX.Y = poziceX.Y - 1
+                If delky(pozice.Y - 1)(pozice.X) < delky(pozice.Y)(pozice.X) And delky(pozice.Y - 1)(pozice.X) > -1 Then
+                    pozice.Y = pozice.Y - 1
                     Continue While
                 End If
             Catch ex As Exception
                 'pokud bod neexistuje dál je to chytaný v Catch
             End Try
             Try
-                If delky(poziceX.Y + 1)(poziceX.X) < delky(poziceX.Y)(poziceX.X) And delky(poziceX.Y + 1)(poziceX.X) > -1 Then
-                    poziceX.Y = poziceX.Y + 1
+                If delky(pozice.Y + 1)(pozice.X) < delky(pozice.Y)(pozice.X) And delky(pozice.Y + 1)(pozice.X) > -1 Then
+                    pozice.Y = pozice.Y + 1
                     Continue While
                 End If
             Catch ex As Exception
