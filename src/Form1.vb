@@ -18,8 +18,7 @@ Public Class Form1
     Private Function command(address) As String
         Dim webClient As New WebClient
         Dim prikaz As String = String.Format("{0}/{1}", txtServer.Text, address)
-        Dim data As String = webClient.DownloadString(prikaz)
-        Return data
+        Return webClient.DownloadString(prikaz)
     End Function
 
     Private Sub printMap(lines As List(Of String))
@@ -72,8 +71,7 @@ Public Class Form1
     End Sub
 
     Private Sub btnPohyb_Click(sender As Button, e As EventArgs) Handles btnUp.Click, btnRight.Click, btnLeft.Click, btnDown.Click
-        Dim DataCmd As String = command(String.Format("tah?id={0}&pohyb={1}", idHry, sender.Tag))
-        LoadStandartOutput(DataCmd)
+        LoadStandartOutput(command(String.Format("tah?id={0}&pohyb={1}", idHry, sender.Tag)))
     End Sub
 
     Private Sub LoadStandartOutput(output As String)
@@ -108,14 +106,11 @@ Public Class Form1
         End If
         list.RemoveAt(0)
         list.RemoveAt(0)
-        Dim data
         ' After removing the id and move count, entries 0–9 are map rows, 10 is this player and 11
         ' the opponent, if any.
-        data = list(10)
-        ja.nactiData(data)
+        ja.nactiData(list(10))
         Try  'nutné protože když není na mapě protivník
-            data = list(11)
-            protivnik.nactiData(data)
+            protivnik.nactiData(list(11))
         Catch ex As Exception
             ' Once Nothing, later responses also fail here because nactiData is called on Nothing,
             ' so the opponent stays absent until a reset. pocetTahuProMe then counts all moves as

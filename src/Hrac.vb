@@ -18,8 +18,8 @@ Class Hrac
         Dim rozdelenej() As String = radek.Split(" ")
         ' Fields are "x y poklad score"; coordinates arrive 1-based, so "3 5 0 12" gives cell x=2,
         ' y=4.
-        x = CDbl(rozdelenej(0)) - 1
-        y = CDbl(rozdelenej(1)) - 1
+        x = rozdelenej(0) - 1
+        y = rozdelenej(1) - 1
         poklad = rozdelenej(2)
         score = rozdelenej(3)
     End Sub
